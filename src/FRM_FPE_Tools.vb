@@ -691,7 +691,7 @@ Public Class FRM_FPE_Tools
     End Function
 
 
-    Private Sub lstFiles_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub lstFiles_DoubleClick(sender As Object, e As EventArgs) Handles lstFiles.DoubleClick
         ' Open the selected file in the default program.    
         For Each file As String In lstFiles.SelectedItems
             System.Diagnostics.Process.Start(file)

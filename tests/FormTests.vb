@@ -161,4 +161,16 @@ Public Class FormTests
         Assert.True(form.IsDisposed)
     End Sub
 
+    <Fact>
+    Public Sub Job7_DoubleClickStartsTheListedFile()
+        Dim ran = Path.Combine(folder, "ran")
+        Dim script = Write("run.sh", "#!/bin/sh" & vbLf & "touch """ & ran & """" & vbLf)
+        Process.Start("chmod", "+x """ & script & """").WaitForExit()
+        Pick()
+        Dim list = CType(Ctl("lstFiles"), ListBox)
+        list.SelectedItem = script
+        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, {EventArgs.Empty})
+        Assert.True(SpinWait.SpinUntil(Function() File.Exists(ran), 10000))
+    End Sub
+
 End Class
