@@ -5,8 +5,8 @@ Imports AppHost
 
 ''' <summary>
 ''' Main window. lstFiles holds the main pass over txtFind, and LST_FPI_Files holds the five FPI
-''' passes, one for each TXT_FindFPI box. All five FPI passes use TXT_ReplaceFPI as their
-''' replacement.
+''' passes, one for each TXT_FindFPI box. The FPI passes of TXT_FindFPI and TXT_FindFPI5 use
+''' TXT_ReplaceFPI as their replacement; those of the other three boxes only list.
 ''' </summary>
 Public Class FRM_FPE_Tools
 
@@ -29,8 +29,8 @@ Public Class FRM_FPE_Tools
 
 
     ''' <summary>
-    ''' Runs the main pass and the five FPI passes with no replacement text. If txtFind holds text,
-    ''' PopulateListBox also runs the FPI passes itself and closes the form.
+    ''' Runs the main pass and the five FPI passes with no replacement text, so files are only
+    ''' listed and the form stays open.
     ''' </summary>
     Private Sub btnFind_Click(sender As Object, e As EventArgs) Handles btnFind.Click
 
@@ -113,17 +113,18 @@ Public Class FRM_FPE_Tools
             'The number of occurences of FILEPATTERN will be shown in a Msgbox.  If you replace,
             'that number will be the number of occurrences that matched the filepattern while
             'FINDSTRING will be replaced by REPLACEARG.  
-            If FindString Is Nothing Then
-                ' List-only mode: the count covers every file matching the patterns, the FPI
-                ' passes are not run from here, and the form stays open.
+            If FindString Is Nothing OrElse ReplaceArg Is Nothing Then
+                ' List-only mode: the count covers every listed file, the FPI passes are not run
+                ' from here, and the form stays open.
                 MsgBox("There are " & lstFilesArg.Items.Count & " total matching files with that file pattern that will have the search string replaced.", vbOKOnly & vbInformation, "Initial Search Results")
 
             Else
                 'Find in FPI lists as well...
                 PopulateFPIListBox(LST_FPI_Files, txtStartDirectory.Text, cboPattern.Text, TXT_FindFPI.Text, TXT_ReplaceFPI.Text)
-                PopulateFPIListBox2(LST_FPI_Files, txtStartDirectory.Text, cboPattern.Text, TXT_FindFPI2.Text, TXT_ReplaceFPI.Text)
-                PopulateFPIListBox3(LST_FPI_Files, txtStartDirectory.Text, cboPattern.Text, TXT_FindFPI3.Text, TXT_ReplaceFPI.Text)
-                PopulateFPIListBox4(LST_FPI_Files, txtStartDirectory.Text, cboPattern.Text, TXT_FindFPI4.Text, TXT_ReplaceFPI.Text)
+                ' The &H, &O and &B passes only list: the FPI replacement would corrupt numeric literals.
+                PopulateFPIListBox2(LST_FPI_Files, txtStartDirectory.Text, cboPattern.Text, TXT_FindFPI2.Text, Nothing)
+                PopulateFPIListBox3(LST_FPI_Files, txtStartDirectory.Text, cboPattern.Text, TXT_FindFPI3.Text, Nothing)
+                PopulateFPIListBox4(LST_FPI_Files, txtStartDirectory.Text, cboPattern.Text, TXT_FindFPI4.Text, Nothing)
                 PopulateFPIListBox5(LST_FPI_Files, txtStartDirectory.Text, cboPattern.Text, TXT_FindFPI5.Text, TXT_ReplaceFPI.Text)
 
                 '# of total files
@@ -484,25 +485,33 @@ Public Class FRM_FPE_Tools
             Else
 
                 'This routine follows if you have a replacement you want to make.
-                Dim sText As String = System.IO.File.ReadAllText(FI.FullName)
-                ' A match means the find string sits inside a longer identifier. In its upper- or
-                ' lower-case form it is followed by capital letters or digits, or preceded by word
-                ' characters. FindARG is inserted without escaping, so regex metacharacters in it
-                ' act as pattern syntax, and matching is case-sensitive.
-                Dim r As New Regex("\b\w*" & FindARG.ToUpper & "[A-Z0-9]+\w*\b|\b\w+[A-Z0-9]*" & FindARG.ToLower & "[A-Z0-9]+\w*\b|\b\w*" & FindARG.ToLower & "[A-Z0-9]+\b|\b(?<![A-Z])[A-Z0-9]+\w*" & FindARG.ToLower & "\w*\b|\b(?<![a-z])[a-z0-9]+\w*" & FindARG.ToUpper & "\w*\b") 'start with wildcard #letter or number##wildcard, end with wildcard#letter or number##wildcard
-                ' The test is inverted: a file is listed and rewritten only when the pattern does
-                ' not match. Files that never contain the find string also pass, so they are
-                ' listed and written back with unchanged text.
-                If Not r.Match(sText).Success Then
+                Dim enc As System.Text.Encoding = FileEncoding(FI.FullName)
+                Dim sText As String = System.IO.File.ReadAllText(FI.FullName, enc)
+                Dim sNewText As String = sText
+                Dim bListed As Boolean = False
+                ' FindARG and ReplaceARG are comma-separated lists: each find text is replaced by
+                ' the replacement at the same position.
+                Dim sFinds() As String = FindARG.Split(","c)
+                For i As Integer = 0 To sFinds.Length - 1
+                    ' A match means the find string sits inside a longer identifier. In its upper- or
+                    ' lower-case form it is followed by capital letters or digits, or preceded by word
+                    ' characters. Matching is case-sensitive.
+                    Dim r As New Regex("\b\w*" & Regex.Escape(sFinds(i).ToUpper) & "[A-Z0-9]+\w*\b|\b\w+[A-Z0-9]*" & Regex.Escape(sFinds(i).ToLower) & "[A-Z0-9]+\w*\b|\b\w*" & Regex.Escape(sFinds(i).ToLower) & "[A-Z0-9]+\b|\b(?<![A-Z])[A-Z0-9]+\w*" & Regex.Escape(sFinds(i).ToLower) & "\w*\b|\b(?<![a-z])[a-z0-9]+\w*" & Regex.Escape(sFinds(i).ToUpper) & "\w*\b") 'start with wildcard #letter or number##wildcard, end with wildcard#letter or number##wildcard
+                    ' The test is inverted: a find text is replaced only when the pattern does not
+                    ' match and the file contains it.
+                    If Not r.Match(sText).Success AndAlso sText.Contains(sFinds(i)) Then
+                        bListed = True
+                        If ReplaceARG IsNot Nothing Then
+                            ' String.Replace is case-sensitive and replaces every occurrence in the
+                            ' file, not only the positions the regex looked at.
+                            sNewText = sNewText.Replace(sFinds(i), ReplaceARG.Split(","c)(i))
+                        End If
+                    End If
+                Next
+                If bListed Then
                     lst.Items.Add(FI.FullName)
                     If ReplaceARG IsNot Nothing Then
-
-                        ' String.Replace is case-sensitive and replaces every occurrence in the
-                        ' file, not only the positions the regex looked at. WriteAllText without
-                        ' an encoding writes UTF-8 without a BOM, whatever encoding ReadAllText
-                        ' detected.
-                        System.IO.File.WriteAllText(FI.FullName, sText.Replace(FindARG, ReplaceARG))
-
+                        System.IO.File.WriteAllText(FI.FullName, sNewText, enc)
                     End If
                 End If
 
@@ -527,17 +536,17 @@ Public Class FRM_FPE_Tools
                 LST_FPI_Files.Items.Add(FI.FullName)
             Else
                 'This routine follows if you have a replacement you want to make.
-                Dim sText As String = System.IO.File.ReadAllText(FI.FullName)
-                ' Unlike FillListCore, a match here includes the file. The match needs "FPI_" at
-                ' the start of a word, directly followed by the find string in all-lower or
-                ' all-upper case. FindARG is not escaped.
-                Dim r As New Regex("(?<![\w])FPI_" & FindARG.ToLower & "\w*\b|\b(?<![a-z])FPI_" & FindARG.ToUpper & "\w*\b")
+                Dim enc As System.Text.Encoding = FileEncoding(FI.FullName)
+                Dim sText As String = System.IO.File.ReadAllText(FI.FullName, enc)
+                ' Unlike FillListCore, a match here includes the file. The match needs the find
+                ' string, the prefix itself, at the start of a word in all-lower or all-upper case.
+                Dim r As New Regex("(?<![\w])" & Regex.Escape(FindARG.ToLower) & "\w*\b|\b(?<![a-z])" & Regex.Escape(FindARG.ToUpper) & "\w*\b")
                 If r.Match(sText).Success Then
                     LST_FPI_Files.Items.Add(FI.FullName)
                     If ReplaceARG IsNot Nothing Then
                         ' Every occurrence of FindARG in the file is replaced, including ones away
-                        ' from the matched "FPI_" token.
-                        System.IO.File.WriteAllText(FI.FullName, (sText.Replace(FindARG, ReplaceARG)))
+                        ' from the matched word.
+                        System.IO.File.WriteAllText(FI.FullName, (sText.Replace(FindARG, ReplaceARG)), enc)
                     End If
                 End If
 
@@ -563,12 +572,13 @@ Public Class FRM_FPE_Tools
                 LST_FPI_Files.Items.Add(FI.FullName)
             Else
                 'This routine follows if you have a replacement you want to make.
-                Dim sText As String = System.IO.File.ReadAllText(FI.FullName)
-                Dim r As New Regex("(?<![\w])FPI_" & FindARG.ToLower & "\w*\b|\b(?<![a-z])FPI_" & FindARG.ToUpper & "\w*\b")
+                Dim enc As System.Text.Encoding = FileEncoding(FI.FullName)
+                Dim sText As String = System.IO.File.ReadAllText(FI.FullName, enc)
+                Dim r As New Regex("(?<![\w])" & Regex.Escape(FindARG.ToLower) & "\w*\b|\b(?<![a-z])" & Regex.Escape(FindARG.ToUpper) & "\w*\b")
                 If r.Match(sText).Success Then
                     LST_FPI_Files.Items.Add(FI.FullName)
                     If ReplaceARG IsNot Nothing Then
-                        System.IO.File.WriteAllText(FI.FullName, (sText.Replace(FindARG, ReplaceARG)))
+                        System.IO.File.WriteAllText(FI.FullName, (sText.Replace(FindARG, ReplaceARG)), enc)
                     End If
                 End If
 
@@ -590,12 +600,13 @@ Public Class FRM_FPE_Tools
                 LST_FPI_Files.Items.Add(FI.FullName)
             Else
                 'This routine follows if you have a replacement you want to make.
-                Dim sText As String = System.IO.File.ReadAllText(FI.FullName)
-                Dim r As New Regex("(?<![\w])FPI_" & FindARG.ToLower & "\w*\b|\b(?<![a-z])FPI_" & FindARG.ToUpper & "\w*\b")
+                Dim enc As System.Text.Encoding = FileEncoding(FI.FullName)
+                Dim sText As String = System.IO.File.ReadAllText(FI.FullName, enc)
+                Dim r As New Regex("(?<![\w])" & Regex.Escape(FindARG.ToLower) & "\w*\b|\b(?<![a-z])" & Regex.Escape(FindARG.ToUpper) & "\w*\b")
                 If r.Match(sText).Success Then
                     LST_FPI_Files.Items.Add(FI.FullName)
                     If ReplaceARG IsNot Nothing Then
-                        System.IO.File.WriteAllText(FI.FullName, (sText.Replace(FindARG, ReplaceARG)))
+                        System.IO.File.WriteAllText(FI.FullName, (sText.Replace(FindARG, ReplaceARG)), enc)
                     End If
                 End If
 
@@ -617,12 +628,13 @@ Public Class FRM_FPE_Tools
                 LST_FPI_Files.Items.Add(FI.FullName)
             Else
                 'This routine follows if you have a replacement you want to make.
-                Dim sText As String = System.IO.File.ReadAllText(FI.FullName)
-                Dim r As New Regex("(?<![\w])FPI_" & FindARG.ToLower & "\w*\b|\b(?<![a-z])FPI_" & FindARG.ToUpper & "\w*\b")
+                Dim enc As System.Text.Encoding = FileEncoding(FI.FullName)
+                Dim sText As String = System.IO.File.ReadAllText(FI.FullName, enc)
+                Dim r As New Regex("(?<![\w])" & Regex.Escape(FindARG.ToLower) & "\w*\b|\b(?<![a-z])" & Regex.Escape(FindARG.ToUpper) & "\w*\b")
                 If r.Match(sText).Success Then
                     LST_FPI_Files.Items.Add(FI.FullName)
                     If ReplaceARG IsNot Nothing Then
-                        System.IO.File.WriteAllText(FI.FullName, (sText.Replace(FindARG, ReplaceARG)))
+                        System.IO.File.WriteAllText(FI.FullName, (sText.Replace(FindARG, ReplaceARG)), enc)
                     End If
                 End If
 
@@ -644,12 +656,13 @@ Public Class FRM_FPE_Tools
                 LST_FPI_Files.Items.Add(FI.FullName)
             Else
                 'This routine follows if you have a replacement you want to make.
-                Dim sText As String = System.IO.File.ReadAllText(FI.FullName)
-                Dim r As New Regex("(?<![\w])FPI_" & FindARG.ToLower & "\w*\b|\b(?<![a-z])FPI_" & FindARG.ToUpper & "\w*\b")
+                Dim enc As System.Text.Encoding = FileEncoding(FI.FullName)
+                Dim sText As String = System.IO.File.ReadAllText(FI.FullName, enc)
+                Dim r As New Regex("(?<![\w])" & Regex.Escape(FindARG.ToLower) & "\w*\b|\b(?<![a-z])" & Regex.Escape(FindARG.ToUpper) & "\w*\b")
                 If r.Match(sText).Success Then
                     LST_FPI_Files.Items.Add(FI.FullName)
                     If ReplaceARG IsNot Nothing Then
-                        System.IO.File.WriteAllText(FI.FullName, (sText.Replace(FindARG, ReplaceARG)))
+                        System.IO.File.WriteAllText(FI.FullName, (sText.Replace(FindARG, ReplaceARG)), enc)
                     End If
                 End If
 
@@ -682,6 +695,21 @@ Public Class FRM_FPE_Tools
     End Function
     '*****************************************************************************************
 
+    ''' <summary>
+    ''' The encoding that a file is read and written back in: the one its byte order mark names,
+    ''' else UTF-8 when its bytes are valid UTF-8, else the ANSI code page.
+    ''' </summary>
+    Private Function FileEncoding(sFile As String) As System.Text.Encoding
+        Using sr As New StreamReader(sFile, New System.Text.UTF8Encoding(False, True), True)
+            Try
+                sr.ReadToEnd()
+                Return sr.CurrentEncoding
+            Catch ex As System.Text.DecoderFallbackException
+                Return System.Text.Encoding.GetEncoding(Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage)
+            End Try
+        End Using
+    End Function
+
     Private Function GetBetween(x As String, y As String, z As String) As String
         ' Example: x = "Code (*.vb)" and y = "(" found at 5 give s = 6. Then z = ")" found at 10
         ' gives Substring(6, 4) = "*.vb".
@@ -707,8 +735,7 @@ Public Class FRM_FPE_Tools
         If CHK_Basic.Checked = True Then
             txtFind.Text = ""
             TXT_FindFPI.Text = ""
-            ' txtFind is passed whole to FillListCore, so the commas are part of the searched text
-            ' rather than separators.
+            ' FillListCore splits txtFind and txtReplaceWith at the commas and pairs them.
             txtFind.Text = "&H,&O,&B,FPI_"
             TXT_FindFPI.Text = "FPI_"
             TXT_FindFPI2.Text = ""

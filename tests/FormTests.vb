@@ -120,11 +120,16 @@ Public Class FormTests
     <InlineData("CHK_Basic", "CHK_PBR")>
     <InlineData("CHK_PBR", "CHK_Basic")>
     Public Sub Jobs4And5_ModeFillsTheBoxesAndLocksTheOther_UncheckClearsThem(mode As String, other As String)
+        Dim fpi = Write("fpi.bas", "Declare FPI_Open")
         Pick()
         Ctl(mode).Checked = True
         Assert.Equal({"&H,&O,&B,FPI_", "FPI_", "&H", "&O", "&B", "FPI_", "'&H,'&O,'&B,FPI_", "FPIC."}, ModeTexts())
         Assert.False(Ctl(other).Enabled)
         Assert.True(Ctl("btnFindAndReplace").Enabled)
+        ' Picking the folder again only finds: nothing is rewritten and the window stays open.
+        Assert.StartsWith("Initial Search Results: There are 0 total", Pick().Last())
+        Assert.Equal("Declare FPI_Open", File.ReadAllText(fpi))
+        Assert.True(form.Visible)
         Ctl(mode).Checked = False
         Assert.All(ModeTexts(), Sub(t) Assert.Equal("", t))
         Assert.True(Ctl(other).Enabled)
@@ -133,22 +138,25 @@ Public Class FormTests
 
     <Fact>
     Public Sub Job6_FindAndReplaceRewritesTheSelectedFilesAndCloses()
-        Dim main = Write("main.bas", "s = ""&H,&O,&B,FPI_""")
-        Dim fpi = Write("fpi.bas", "Declare FPI_FPI_Open")
-        Dim hex = Write(Path.Combine("sub", "hex.bas"), "x = FPI_&HFF")
+        Dim main = Write("main.bas", "a = &hff : b = &HFF + &O17 + &B101")
+        Dim fpi = Write("fpi.bas", "Declare FPI_Open")
+        ' A legacy ANSI file keeps its encoding.
+        Dim ansi = Write(Path.Combine("sub", "ansi.bas"), "")
+        Dim encoding = Text.Encoding.GetEncoding(1252)
+        File.WriteAllBytes(ansi, encoding.GetBytes("' café" & vbLf & "x = &HFF"))
         Pick()
         Ctl("CHK_Basic").Checked = True
         Dim seen = Answer(Sub() Ctl("btnFindAndReplace").PerformClick())
-        Assert.StartsWith("More Search Results: There are a total of 3 total", Assert.Single(seen))
-        Assert.Equal("s = ""'&H,'&O,'&B,FPI_""", File.ReadAllText(main))
-        Assert.Equal("Declare FPIC.FPIC.Open", File.ReadAllText(fpi))
-        Assert.Equal("x = FPI_FPIC.FF", File.ReadAllText(hex))
+        Assert.StartsWith("More Search Results: There are a total of 2 total", Assert.Single(seen))
+        Assert.Equal("a = &hff : b = '&HFF + '&O17 + '&B101", File.ReadAllText(main))
+        Assert.Equal("Declare FPIC.Open", File.ReadAllText(fpi))
+        Assert.Equal(encoding.GetBytes("' café" & vbLf & "x = '&HFF"), File.ReadAllBytes(ansi))
         Assert.True(form.IsDisposed)
     End Sub
 
     <Fact>
     Public Sub Job6_UnreadableFileIsReportedAndWithNothingListedSaysNoMore()
-        Dim done = Write("done.bas", "x&H,&O,&B,FPI_ABC")
+        Dim embedded = Write("embedded.bas", "x&HA y&OB z&BC")
         Dim broken = Path.Combine(folder, "broken.bas")
         Process.Start("ln", "-s missing """ & broken & """").WaitForExit()
         Pick()
@@ -157,7 +165,7 @@ Public Class FormTests
         Assert.Equal(7, seen.Count)
         Assert.All(seen.Take(6), Sub(s) Assert.StartsWith(": Error in file: " & broken & ". ", s))
         Assert.StartsWith("No More Search Results: ", seen.Last())
-        Assert.Equal("x&H,&O,&B,FPI_ABC", File.ReadAllText(done))
+        Assert.Equal("x&HA y&OB z&BC", File.ReadAllText(embedded))
         Assert.True(form.IsDisposed)
     End Sub
 
