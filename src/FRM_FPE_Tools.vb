@@ -93,7 +93,7 @@ Public Class FRM_FPE_Tools
 
             ' Holds the search patterns: "Source (*.vb; *.bas)" becomes {"*.vb", "*.bas"}, while
             ' the designer's "*.*" stays a single pattern.
-            Dim sDirectories() As String = GetFileDirectories(sFileTypesArg)
+            Dim sPatterns() As String = GetFilePatterns(sFileTypesArg)
 
             'Set up file pattern     
             If (FindString.Length < 1) Then
@@ -108,7 +108,7 @@ Public Class FRM_FPE_Tools
 
             'Call the routine that returns matching files in the starting directory
             'and in its subdirectories - all matches will be placed into List Box lstFiles.
-            FillRoot(lstFilesArg, objDirInfo, sDirectories, FindString, ReplaceArg)
+            FillRoot(lstFilesArg, objDirInfo, sPatterns, FindString, ReplaceArg)
 
             'The number of occurences of FILEPATTERN will be shown in a Msgbox.  If you replace,
             'that number will be the number of occurrences that matched the filepattern while
@@ -160,7 +160,7 @@ Public Class FRM_FPE_Tools
             ' Initialize the ListBox and variables.         
             LST_FPI_Files.Items.Clear()
 
-            Dim sDirectories() As String = GetFileDirectories(sFileTypesArg)
+            Dim sPatterns() As String = GetFilePatterns(sFileTypesArg)
 
             'Set up file pattern     
             If (FindString.Length < 1) Then
@@ -172,7 +172,7 @@ Public Class FRM_FPE_Tools
 
             'Call the routine that returns matching files in the starting directory
             'and in its subdirectories - all matches will be placed into List Box LST_FPI_Files.
-            FillFPIRoot(lstFilesArg, objDirInfo, sDirectories, FindString, ReplaceArg)
+            FillFPIRoot(lstFilesArg, objDirInfo, sPatterns, FindString, ReplaceArg)
         Catch ex As Exception
 
             MessageBox.Show(ex.Message)
@@ -191,7 +191,7 @@ Public Class FRM_FPE_Tools
             ' Initialize the ListBox and variables.         
             LST_FPI_Files.Items.Clear()
 
-            Dim sDirectories() As String = GetFileDirectories(sFileTypesArg)
+            Dim sPatterns() As String = GetFilePatterns(sFileTypesArg)
 
             'Set up file pattern     
             If (FindString.Length < 1) Then
@@ -203,7 +203,7 @@ Public Class FRM_FPE_Tools
 
             'Call the routine that returns matching files in the starting directory
             'and in its subdirectories - all matches will be placed into List Box LST_FPI_Files.
-            FillFPIRoot2(lstFilesArg, objDirInfo, sDirectories, FindString, ReplaceArg)
+            FillFPIRoot2(lstFilesArg, objDirInfo, sPatterns, FindString, ReplaceArg)
         Catch ex As Exception
 
             MessageBox.Show(ex.Message)
@@ -218,7 +218,7 @@ Public Class FRM_FPE_Tools
             ' Initialize the ListBox and variables.         
             LST_FPI_Files.Items.Clear()
 
-            Dim sDirectories() As String = GetFileDirectories(sFileTypesArg)
+            Dim sPatterns() As String = GetFilePatterns(sFileTypesArg)
 
             'Set up file pattern     
             If (FindString.Length < 1) Then
@@ -230,7 +230,7 @@ Public Class FRM_FPE_Tools
 
             'Call the routine that returns matching files in the starting directory
             'and in its subdirectories - all matches will be placed into List Box LST_FPI_Files.
-            FillFPIRoot3(lstFilesArg, objDirInfo, sDirectories, FindString, ReplaceArg)
+            FillFPIRoot3(lstFilesArg, objDirInfo, sPatterns, FindString, ReplaceArg)
         Catch ex As Exception
 
             MessageBox.Show(ex.Message)
@@ -245,7 +245,7 @@ Public Class FRM_FPE_Tools
             ' Initialize the ListBox and variables.         
             LST_FPI_Files.Items.Clear()
 
-            Dim sDirectories() As String = GetFileDirectories(sFileTypesArg)
+            Dim sPatterns() As String = GetFilePatterns(sFileTypesArg)
 
             'Set up file pattern     
             If (FindString.Length < 1) Then
@@ -257,7 +257,7 @@ Public Class FRM_FPE_Tools
 
             'Call the routine that returns matching files in the starting directory
             'and in its subdirectories - all matches will be placed into List Box LST_FPI_Files.
-            FillFPIRoot4(lstFilesArg, objDirInfo, sDirectories, FindString, ReplaceArg)
+            FillFPIRoot4(lstFilesArg, objDirInfo, sPatterns, FindString, ReplaceArg)
         Catch ex As Exception
 
             MessageBox.Show(ex.Message)
@@ -272,7 +272,7 @@ Public Class FRM_FPE_Tools
             ' Initialize the ListBox and variables.         
             LST_FPI_Files.Items.Clear()
 
-            Dim sDirectories() As String = GetFileDirectories(sFileTypesArg)
+            Dim sPatterns() As String = GetFilePatterns(sFileTypesArg)
 
             'Set up file pattern     
             If (FindString.Length < 1) Then
@@ -284,7 +284,7 @@ Public Class FRM_FPE_Tools
 
             'Call the routine that returns matching files in the starting directory
             'and in its subdirectories - all matches will be placed into List Box LST_FPI_Files.
-            FillFPIRoot5(lstFilesArg, objDirInfo, sDirectories, FindString, ReplaceArg)
+            FillFPIRoot5(lstFilesArg, objDirInfo, sPatterns, FindString, ReplaceArg)
         Catch ex As Exception
 
             MessageBox.Show(ex.Message)
@@ -676,15 +676,15 @@ Public Class FRM_FPE_Tools
     End Sub
 
     '************* Provides an array of STRING file patterns **********************************
-    Private Function GetFileDirectories(filedirs As String) As String()
+    Private Function GetFilePatterns(sFileTypes As String) As String()
         'Initialize
-        If filedirs.Contains("(") Then
+        If sFileTypes.Contains("(") Then
             ' Only the text between the first "(" and the next ")" is used. Without a closing ")",
             ' GetBetween throws and the caller's Catch shows the message.
-            filedirs = GetBetween(filedirs, "(", ")")
+            sFileTypes = GetBetween(sFileTypes, "(", ")")
         End If
         ' Empty entries are kept, so "*.vb; " yields {"*.vb", ""} after trimming.
-        Dim result As String() = filedirs.Split(";"c)
+        Dim result As String() = sFileTypes.Split(";"c)
         'Remove whitespace from all filenames
         Dim i As Integer
         For i = 0 To result.Length - 1
@@ -710,12 +710,12 @@ Public Class FRM_FPE_Tools
         End Using
     End Function
 
-    Private Function GetBetween(x As String, y As String, z As String) As String
-        ' Example: x = "Code (*.vb)" and y = "(" found at 5 give s = 6. Then z = ")" found at 10
-        ' gives Substring(6, 4) = "*.vb".
-        Dim s = x.IndexOf(y) + y.Length
-        Dim e = x.IndexOf(z, s)
-        Return x.Substring(s, e - s)
+    Private Function GetBetween(sText As String, sStart As String, sEnd As String) As String
+        ' Example: sText = "Code (*.vb)" and sStart = "(" found at 5 give iStart = 6. Then sEnd = ")"
+        ' found at 10 gives Substring(6, 4) = "*.vb".
+        Dim iStart = sText.IndexOf(sStart) + sStart.Length
+        Dim iEnd = sText.IndexOf(sEnd, iStart)
+        Return sText.Substring(iStart, iEnd - iStart)
     End Function
 
 
