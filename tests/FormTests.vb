@@ -67,7 +67,7 @@ Public Class FormTests
     End Function
 
     <Fact>
-    Public Sub Job1_StartOpensTheWindowWithTheModesLocked()
+    Public Sub StartOpensTheWindowWithTheModesLocked()
         Using program = Process.Start("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "xFPE.exe") & """")
             Assert.False(program.WaitForExit(3000))
             program.Kill()
@@ -81,7 +81,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub Job2_PickListsTheFolderAndUnlocksTheModes_CancelChangesNothing()
+    Public Sub PickListsTheFolderAndUnlocksTheModes_CancelChangesNothing()
         Dim files = {Write("a.bas", ""), Write(Path.Combine("sub", "b.vb"), "")}
         Pick(cancel:=True)
         Assert.Empty(Listed("lstFiles"))
@@ -95,7 +95,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub Job3_FindListsOnlyThePatternsKinds()
+    Public Sub FindListsOnlyThePatternsKinds()
         Dim files = {Write("a.bas", ""), Write(Path.Combine("sub", "b.vb"), "")}
         Write("c.txt", "")
         Ctl("txtStartDirectory").Text = folder
@@ -108,7 +108,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub Job3_EmptyStartingFolderShowsTheErrorAndGoesOn()
+    Public Sub EmptyStartingFolderShowsTheErrorAndGoesOn()
         Dim message = Assert.ThrowsAny(Of ArgumentException)(Function() New DirectoryInfo("")).Message
         Dim seen = Answer(Sub() Ctl("btnFind").PerformClick())
         Assert.Equal(Enumerable.Repeat(": " & message, 6), seen)
@@ -119,7 +119,7 @@ Public Class FormTests
     <Theory>
     <InlineData("CHK_Basic", "CHK_PBR")>
     <InlineData("CHK_PBR", "CHK_Basic")>
-    Public Sub Jobs4And5_ModeFillsTheBoxesAndLocksTheOther_UncheckClearsThem(mode As String, other As String)
+    Public Sub ModeFillsTheBoxesAndLocksTheOther_UncheckClearsThem(mode As String, other As String)
         Dim fpi = Write("fpi.bas", "Declare FPI_Open")
         Pick()
         Ctl(mode).Checked = True
@@ -137,7 +137,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub Job6_FindAndReplaceRewritesTheSelectedFilesAndCloses()
+    Public Sub FindAndReplaceRewritesTheSelectedFilesAndCloses()
         Dim main = Write("main.bas", "a = &hff : b = &HFF + &O17 + &B101")
         Dim fpi = Write("fpi.bas", "Declare FPI_Open")
         ' A legacy ANSI file keeps its encoding.
@@ -155,7 +155,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub Job6_UnreadableFileIsReportedAndWithNothingListedSaysNoMore()
+    Public Sub UnreadableFileIsReportedAndWithNothingListedSaysNoMore()
         Dim embedded = Write("embedded.bas", "x&HA y&OB z&BC")
         Dim broken = Path.Combine(folder, "broken.bas")
         Process.Start("ln", "-s missing """ & broken & """").WaitForExit()
@@ -170,7 +170,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub Job7_DoubleClickStartsTheListedFile()
+    Public Sub DoubleClickStartsTheListedFile()
         Dim ran = Path.Combine(folder, "ran")
         Dim script = Write("run.sh", "#!/bin/sh" & vbLf & "touch """ & ran & """" & vbLf)
         Process.Start("chmod", "+x """ & script & """").WaitForExit()
